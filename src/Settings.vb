@@ -48,7 +48,7 @@ Public Class Settings
 
     Private Sub Settings_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CoHModderMainForm.ApplyDarkModeColors(Me)
-        Dim config = CoHModderMainForm.LoadJsonConfig()
+        Dim config = ApplicationConfiguration.Load()
         Dim value As Object = Nothing
 
         If config.TryGetValue("gamepath", value) Then
@@ -96,11 +96,11 @@ Public Class Settings
             Return
         End If
 
-        CoHModderMainForm.SetConfigurationValue("autoupdate", CheckBox1.Checked)
-        CoHModderMainForm.SetConfigurationValue("gamepath", TextBox1.Text)
-        CoHModderMainForm.SetConfigurationValue("dontCheckforData", CheckBox2.Checked)
-        CoHModderMainForm.SetConfigurationValue("visualStyle", ComboBox1.SelectedIndex)
-        CoHModderMainForm.SetConfigurationValue("uiScale", GlobalScaling.ScaleFactor)
+        ApplicationConfiguration.SetValue("autoupdate", CheckBox1.Checked)
+        ApplicationConfiguration.SetValue("gamepath", TextBox1.Text)
+        ApplicationConfiguration.SetValue("dontCheckforData", CheckBox2.Checked)
+        ApplicationConfiguration.SetValue("visualStyle", ComboBox1.SelectedIndex)
+        ApplicationConfiguration.SetValue("uiScale", GlobalScaling.ScaleFactor)
         ' Updating the main form's field is what lets the new path take effect without a restart.
         CoHModderMainForm.gamePath = TextBox1.Text
 

@@ -60,17 +60,4 @@ Namespace QuickType
 
     End Class
 
-    Partial Public Class Homecoming
-
-        ''' <summary>
-        ''' A manifest without this key leaves Packages as Nothing.
-        ''' </summary>
-        <Newtonsoft.Json.JsonProperty("packages", NullValueHandling:=Newtonsoft.Json.NullValueHandling.Ignore)>
-        Public Property Packages As Packages
-
-        <Newtonsoft.Json.JsonProperty("profiles", NullValueHandling:=Newtonsoft.Json.NullValueHandling.Ignore)>
-        Public Property Profiles As Profiles
-
-    End Class
-
 End Namespace
