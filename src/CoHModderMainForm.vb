@@ -20,7 +20,7 @@ Public Class CoHModderMainForm
             gamePath = Convert.ToString(value)
         End If
 
-        If config.TryGetValue("uiScale", value) AndAlso Single.TryParse(Convert.ToString(value), scale) AndAlso scale >= 1.0F Then
+        If config.TryGetValue("uiScale", value) AndAlso Single.TryParse(Convert.ToString(value), scale) AndAlso scale >= 1.0F AndAlso scale <= 1.5F Then
             GlobalScaling.ScaleFactor = scale
         End If
 

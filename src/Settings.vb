@@ -71,9 +71,9 @@ Public Class Settings
         End If
 
         Dim scale As Single
-        ' An unparseable value or one below 1.0 falls back to 1.0, which matches the 100% minimum
-        ' of the spinner. For example, 1.25 shows as 125.
-        If config.TryGetValue("uiScale", value) AndAlso Single.TryParse(Convert.ToString(value), scale) AndAlso scale >= 1.0F Then
+        ' An unparseable value or one outside 1.0 to 1.5 falls back to 1.0, which keeps it within
+        ' the spinner's 100% to 150%. For example, 1.25 shows as 125.
+        If config.TryGetValue("uiScale", value) AndAlso Single.TryParse(Convert.ToString(value), scale) AndAlso scale >= 1.0F AndAlso scale <= 1.5F Then
             GlobalScaling.ScaleFactor = scale
         Else
             GlobalScaling.ScaleFactor = 1.0F
