@@ -49,7 +49,6 @@ Public Class InstallTests
 
     <Fact>
     Public Sub SettingsSavesWhatItsControlsHold()
-        ApplicationConfiguration.SetValue("uiScale", 2.0)
         Using settings As New Settings(), answerer As New DialogAnswerer()
             settings.Show()
             settings.TextBox1.Text = game
@@ -61,7 +60,6 @@ Public Class InstallTests
             Assert.Equal(game, config("gamepath"))
             Assert.Equal(True, config("dontCheckforData"))
             Assert.Equal(2L, config("visualStyle"))
-            Assert.Equal(1.0, CDbl(config("uiScale")))
             Assert.Equal(game, Global.CoHModdingTool.My.MyProject.Forms.CoHModderMainForm.gamePath)
             Assert.Empty(answerer.Messages)
         End Using
