@@ -3,8 +3,8 @@ Imports System.Reflection
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Answers every modal window that a job opens, so that no test waits on one: message boxes are
-''' closed and their text kept, other dialogs go to the test's own answer.
+''' Answers every modal window that the program opens, so that no test waits on one: message
+''' boxes are closed and their text kept, other dialogs go to the test's own answer.
 ''' </summary>
 Public Class DialogAnswerer
     Implements IDisposable
